@@ -1,0 +1,345 @@
+Imports System.ComponentModel
+Imports System.Data.SQLite
+Imports System.IO
+
+Public Class Main
+    Public con As New SQLiteConnection   'SQL connection
+    ''' <summary>
+    ''' Closes the parenthesis opened in each count label, e.g. "Main: (" &amp; 40 &amp; cards gives
+    ''' "Main: (40 cards)".
+    ''' </summary>
+    Private Const cards As String = " cards)"
+    Private Sub main_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        'sets connection string and opens the connection
+        con.ConnectionString = "Data Source= cards.cdb"
+        ' The connection stays open for the form's whole lifetime, because getCardName and
+        ' getCardType query it for every card. It is closed only in main_Closing. The database
+        ' path is relative to the working directory.
+        con.Open()
+    End Sub
+
+    Private Sub btnBrowse_Click(sender As Object, e As EventArgs) Handles btnBrowse.Click
+        'dialog box that shows local directory and looking for ydk files
+        Dim files As New OpenFileDialog()
+        files.Title = "Open .ydk file"
+        ' Resolves cards.cdb against the current directory, the same place the connection string
+        ' looks, so the dialog opens beside the database.
+        files.InitialDirectory = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath("cards.cdb"))
+        files.Filter = "YGOPRO Deck File (*.ydk)|*.ydk*"
+        files.FilterIndex = 2
+        files.RestoreDirectory = True
+
+        If files.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            'sets filename textbox to file directory
+            txtFilename.Text = files.FileName
+        End If
+    End Sub
+
+    Private Sub btnDisplay_Click(sender As Object, e As EventArgs) Handles btnDisplay.Click
+        Try
+            'clear Listboxes
+            lstMain.Items.Clear()
+            lstExtra.Items.Clear()
+            lstSide.Items.Clear()
+            Using sr As New StreamReader(txtFilename.Text)
+                Dim group As String = ""
+                'read in first 3 lines
+                Dim i As Integer = 0
+                ' Three reads happen here. The first two lines are skipped, and the third stays in
+                ' group as the first main-deck id, which the loop below handles.
+                Do
+                    group = sr.ReadLine
+                    i = i + 1
+                Loop While (i <= 2)
+
+                ' Each section ends only at its exact marker line, which is not added itself. The
+                ' following ReadLine moves past the marker.
+                While group <> "#extra"
+                    ' The list boxes are Sorted, so names appear alphabetically whatever order the
+                    ' file lists them in.
+                    lstMain.Items.Add(getCardName(group))
+                    group = sr.ReadLine
+                End While
+
+                group = sr.ReadLine
+                While group <> "!side"
+                    lstExtra.Items.Add(getCardName(group))  'add to listbox
+                    group = sr.ReadLine
+                End While
+
+                group = sr.ReadLine
+                ' ReadLine returns Nothing at end of file, and VB compares Nothing as equal to an
+                ' empty string, so either a blank line or the end of the file ends the side deck.
+                While group <> ""
+                    lstSide.Items.Add(getCardName(group))   'add to listbox
+                    group = sr.ReadLine
+                End While
+
+                'update title with number of cards
+                lblMain.Text = "Main: (" & lstMain.Items.Count & cards
+                lblExtra.Text = "Extra (" & lstExtra.Items.Count & cards
+                lblSide.Text = "Side: (" & lstSide.Items.Count & cards
+
+                ' Loading stays locked until Clear is pressed, which empties the lists and
+                ' re-enables these buttons.
+                btnBrowse.Enabled = False
+                btnDisplay.Enabled = False
+                btnClear.Enabled = True
+                btnConvertTxt.Enabled = True
+            End Using
+        Catch ex As Exception
+            MsgBox("File Not Found!", , "Error!")
+        End Try
+
+    End Sub
+
+    Private Sub btnConvertTxt_Click(sender As Object, e As EventArgs) Handles btnConvertTxt.Click
+        Try
+            'open dialog box to specify preferences
+            Dim convPrefs As New convertToTxt
+            convPrefs.ShowDialog()
+
+            Using inputFile As New StreamReader(txtFilename.Text)
+                Dim group As String = ""
+                Dim i As Integer = 0
+                Do
+                    group = inputFile.ReadLine
+                    i = i + 1
+                Loop While (i <= 2)
+
+                ' The .txt extension is always appended, so a name that already ends in .txt gets
+                ' a second one.
+                Using outputFile As New StreamWriter(convPrefs.getOutputFileName & ".txt")
+                    'group by type
+                    If (convPrefs.getGroupByType) Then
+                        Dim mm(0), ms(0), mt(0), em(0), es(0), ex(0), sm(0), ss(0), st(0), se(0), sx(0), sxx(0) As String
+
+                        'main deck
+                        'sort into monster, spell, trap
+                        While (group <> "#extra")
+                            Select Case getCardType(group)
+                                Case cT.Monster : storeIntoArray(mm, group)
+                                Case cT.Spell : storeIntoArray(ms, group)
+                                Case cT.Trap : storeIntoArray(mt, group)
+                                Case Else : MsgBox("Main")
+                            End Select
+                            group = inputFile.ReadLine
+                        End While
+
+                        group = inputFile.ReadLine
+                        'extra deck
+                        'sort into fusion, syncro, XYZ
+                        While (group <> "!side")
+                            Select Case getCardType(group)
+                                Case cT.Fusion : storeIntoArray(em, group)
+                                Case cT.Synchro : storeIntoArray(es, group)
+                                Case cT.Xyz : storeIntoArray(ex, group)
+                                Case Else : MsgBox("Extra")
+                            End Select
+                            group = inputFile.ReadLine
+                        End While
+
+                        group = inputFile.ReadLine
+                        'side deck
+                        'sort into monster, spell, trap, Fusion, syncro, and XYZ
+                        While (group <> "")
+                            Select Case getCardType(group)
+                                Case cT.Monster : storeIntoArray(sm, group)
+                                Case cT.Spell : storeIntoArray(ss, group)
+                                Case cT.Trap : storeIntoArray(st, group)
+                                Case cT.Fusion : storeIntoArray(se, group)
+                                Case cT.Synchro : storeIntoArray(sx, group)
+                                Case cT.Xyz : storeIntoArray(sxx, group)
+                                Case Else : MsgBox("side")
+                            End Select
+                            group = inputFile.ReadLine
+                        End While
+
+                        reDimAndSort(mm)
+                        reDimAndSort(ms)
+                        reDimAndSort(mt)
+                        reDimAndSort(em)
+                        reDimAndSort(es)
+                        reDimAndSort(ex)
+                        reDimAndSort(sm)
+                        reDimAndSort(ss)
+                        reDimAndSort(st)
+                        reDimAndSort(se)
+                        reDimAndSort(sx)
+                        reDimAndSort(sxx)
+
+                        ' Lengths are read after reDimAndSort, so each count matches the names
+                        ' printed and the section total is the sum of its per-type counts.
+                        outputFile.WriteLine("Main: (" & (mm.Length + ms.Length + mt.Length) & cards)
+                        outputFile.WriteLine("  Monsters: (" & mm.Length & cards)
+                        printNamesInTxt(outputFile, mm)
+                        outputFile.WriteLine("  Spells: (" & ms.Length & cards)
+                        printNamesInTxt(outputFile, ms)
+                        outputFile.WriteLine("  Traps: (" & mt.Length & cards)
+                        printNamesInTxt(outputFile, mt)
+
+                        outputFile.WriteLine("Extra: (" & (em.Length + es.Length + ex.Length) & cards)
+                        outputFile.WriteLine("  Fusion: (" & em.Length & cards)
+                        printNamesInTxt(outputFile, em)
+                        outputFile.WriteLine("  Syncro: (" & es.Length & cards)
+                        printNamesInTxt(outputFile, es)
+                        outputFile.WriteLine("  XYZ: (" & ex.Length & cards)
+                        printNamesInTxt(outputFile, ex)
+
+                        outputFile.WriteLine("Side: (" & (sm.Length + ss.Length + st.Length + se.Length + sx.Length + sxx.Length) & cards)
+                        outputFile.WriteLine("  Monsters: (" & sm.Length & cards)
+                        printNamesInTxt(outputFile, sm)
+                        outputFile.WriteLine("  Spells: (" & ss.Length & cards)
+                        printNamesInTxt(outputFile, ss)
+                        outputFile.WriteLine("  Traps: (" & st.Length & cards)
+                        printNamesInTxt(outputFile, st)
+                        outputFile.WriteLine("  Fusion: (" & se.Length & cards)
+                        printNamesInTxt(outputFile, se)
+                        outputFile.WriteLine("  Syncro: (" & sx.Length & cards)
+                        printNamesInTxt(outputFile, sx)
+                        outputFile.WriteLine("  XYZ: (" & sxx.Length & cards)
+                        printNamesInTxt(outputFile, sxx)
+                    Else 'not group by type
+                        Dim m(0), ext(0), s(0) As String
+
+                        'main deck
+                        While (group <> "#extra")
+                            ' Same one-spare-slot growth as storeIntoArray; reDimAndSort below
+                            ' trims the spare slot.
+                            m(m.Length - 1) = getCardName(group)
+                            ReDim Preserve m(m.Length)
+                            group = inputFile.ReadLine
+                        End While
+
+                        group = inputFile.ReadLine
+                        'extra deck
+                        While (group <> "!side")
+                            ext(ext.Length - 1) = getCardName(group)
+                            ReDim Preserve ext(ext.Length)
+                            group = inputFile.ReadLine
+                        End While
+
+                        group = inputFile.ReadLine
+                        'side deck
+                        While (group <> "")
+                            s(s.Length - 1) = getCardName(group)
+                            ReDim Preserve s(s.Length)
+                            group = inputFile.ReadLine
+                        End While
+
+                        reDimAndSort(m)
+                        reDimAndSort(ext)
+                        reDimAndSort(s)
+
+                        outputFile.WriteLine("Main: (" & m.Length & cards)
+                        printNamesInTxt(outputFile, m)
+
+                        outputFile.WriteLine("Extra: (" & ext.Length & cards)
+                        printNamesInTxt(outputFile, ext)
+
+                        outputFile.WriteLine("Side: (" & s.Length & cards)
+                        printNamesInTxt(outputFile, s)
+                    End If
+                End Using
+            End Using
+        Catch ex As Exception
+            MsgBox("File Not Found!", , "Error!")
+        End Try
+    End Sub
+    Private Sub btnClear_Click(sender As Object, e As EventArgs) Handles btnClear.Click
+        lstMain.Items.Clear()
+        lstExtra.Items.Clear()
+        lstSide.Items.Clear()
+        txtFilename.Text = ""
+        btnBrowse.Enabled = True
+        btnDisplay.Enabled = True
+        btnClear.Enabled = False
+        btnConvertTxt.Enabled = False
+        btnConvertWrd.Enabled = False
+    End Sub
+
+    Private Sub main_Closing(sender As Object, e As CancelEventArgs) Handles MyBase.Closing
+        'closes connection when form is closed
+        con.Close()
+    End Sub
+
+    'Returns the name of the card given connection id from YDK file
+    Public Function getCardName(cardNo As String) As String
+        ' Stays empty when no row matches the id. If several rows match, the last one read wins.
+        getCardName = ""
+        Using command As New SQLiteCommand(con)
+            command.CommandText = "SELECT * FROM texts WHERE id = @id"
+            command.Parameters.AddWithValue("@id", cardNo)
+            Dim reader As SQLiteDataReader = command.ExecuteReader
+            Using (reader)
+                While reader.Read
+                    'sets cardname to the 2nd column of the resulting row (name of card)
+                    getCardName = reader.GetString(1)
+                End While
+            End Using
+        End Using
+    End Function
+
+    'returns an int from type enumeration of cardtype given the card id
+    Public Enum cT
+        Monster
+        Spell
+        Trap
+        Fusion
+        Synchro
+        Xyz
+    End Enum
+    Public Function getCardType(cardNo As String) As Integer
+        Dim type As Long
+        Using command As New SQLiteCommand(con)
+            command.CommandText = "SELECT * FROM datas WHERE id = @id"
+            command.Parameters.AddWithValue("@id", cardNo)
+            Dim reader As SQLiteDataReader = command.ExecuteReader
+            Using (reader)
+                While reader.Read
+                    'sets type to the 5th column as a Long of the resulting row (type integer)
+                    type = reader.GetInt64(4)
+                End While
+            End Using
+        End Using
+
+        'card type values
+        Select Case type
+            ' Only these exact values are mapped. Any other value, including 0 when no row matched
+            ' the id, shows a message box instead.
+            Case 17, 33, 129, 130, 161, 545, 1057, 2081, 4113, 4129, 16401, 2097185, 4194337 : getCardType = cT.Monster
+            Case 2, 65538, 131074, 262146, 524290 : getCardType = cT.Spell
+            Case 4, 131076, 1048580 : getCardType = cT.Trap
+            Case 65, 97 : getCardType = cT.Fusion
+            Case 8193, 8225 : getCardType = cT.Synchro
+            Case 8388609, 8388641 : getCardType = cT.Xyz
+            Case Else : MsgBox("Selection" & type)
+        End Select
+    End Function
+
+    'Stores a string into an array then increases array size by 1
+    Public Sub storeIntoArray(ByRef array As String(), cardNo As String)
+        ' The array always keeps one empty slot at the end. The name fills that slot, then the
+        ' array grows by one to open the next, so arrays start as (0) with one empty slot.
+        array(array.Length - 1) = getCardName(cardNo)
+        ReDim Preserve array(array.Length)
+    End Sub
+
+    'Sorts the array
+    Public Sub reDimAndSort(ByRef arrayIn As String())
+        ' Drops the spare trailing slot left by storeIntoArray, so this must run exactly once per
+        ' filled array, and a second call would drop a real name. Three stored cards leave length
+        ' 4, which is trimmed to indices 0 to 2. With nothing stored, length 1 becomes an empty
+        ' array.
+        ReDim Preserve arrayIn(0 To arrayIn.Length - 2)
+        Array.Sort(arrayIn)
+    End Sub
+
+    'Populates a txt document with a string array
+    Public Sub printNamesInTxt(ByRef sw As StreamWriter, ByVal array() As String)
+        For Each element In array
+            ' Six spaces indent each name beneath the two-space type headings.
+            sw.WriteLine("      " & element)
+        Next element
+    End Sub
+End Class
