@@ -52,9 +52,9 @@ Public Class Main
                     i = i + 1
                 Loop While (i <= 2)
 
-                ' Each section ends only at its exact marker line, which is not added itself. The
-                ' following ReadLine moves past the marker.
-                While group <> "#extra"
+                ' Each section ends at its exact marker line, which is not added itself, or at the end
+                ' of the file. The following ReadLine moves past the marker.
+                While group IsNot Nothing AndAlso group <> "#extra"
                     ' The list boxes are Sorted, so names appear alphabetically whatever order the
                     ' file lists them in.
                     lstMain.Items.Add(getCardName(group))
@@ -62,7 +62,7 @@ Public Class Main
                 End While
 
                 group = sr.ReadLine
-                While group <> "!side"
+                While group IsNot Nothing AndAlso group <> "!side"
                     lstExtra.Items.Add(getCardName(group))  'add to listbox
                     group = sr.ReadLine
                 End While
@@ -97,7 +97,7 @@ Public Class Main
         Try
             'open dialog box to specify preferences
             Dim convPrefs As New convertToTxt
-            convPrefs.ShowDialog()
+            If convPrefs.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return
 
             Using inputFile As New StreamReader(txtFilename.Text)
                 Dim group As String = ""
@@ -116,7 +116,7 @@ Public Class Main
 
                         'main deck
                         'sort into monster, spell, trap
-                        While (group <> "#extra")
+                        While (group IsNot Nothing AndAlso group <> "#extra")
                             Select Case getCardType(group)
                                 Case cT.Monster : storeIntoArray(mm, group)
                                 Case cT.Spell : storeIntoArray(ms, group)
@@ -129,7 +129,7 @@ Public Class Main
                         group = inputFile.ReadLine
                         'extra deck
                         'sort into fusion, syncro, XYZ
-                        While (group <> "!side")
+                        While (group IsNot Nothing AndAlso group <> "!side")
                             Select Case getCardType(group)
                                 Case cT.Fusion : storeIntoArray(em, group)
                                 Case cT.Synchro : storeIntoArray(es, group)
@@ -203,7 +203,7 @@ Public Class Main
                         Dim m(0), ext(0), s(0) As String
 
                         'main deck
-                        While (group <> "#extra")
+                        While (group IsNot Nothing AndAlso group <> "#extra")
                             ' Same one-spare-slot growth as storeIntoArray; reDimAndSort below
                             ' trims the spare slot.
                             m(m.Length - 1) = getCardName(group)
@@ -213,7 +213,7 @@ Public Class Main
 
                         group = inputFile.ReadLine
                         'extra deck
-                        While (group <> "!side")
+                        While (group IsNot Nothing AndAlso group <> "!side")
                             ext(ext.Length - 1) = getCardName(group)
                             ReDim Preserve ext(ext.Length)
                             group = inputFile.ReadLine
@@ -305,15 +305,25 @@ Public Class Main
 
         'card type values
         Select Case type
-            ' Only these exact values are mapped. Any other value, including 0 when no row matched
-            ' the id, shows a message box instead.
-            Case 17, 33, 129, 130, 161, 545, 1057, 2081, 4113, 4129, 16401, 2097185, 4194337 : getCardType = cT.Monster
-            Case 2, 65538, 131074, 262146, 524290 : getCardType = cT.Spell
+            ' These exact values are mapped. Any other value shows a message box, then goes by its
+            ' kind bits; 0, when no row matched the id, is none of the kinds.
+            Case 17, 33, 129, 161, 545, 1057, 2081, 4113, 4129, 16401, 2097185, 4194337 : getCardType = cT.Monster
+            Case 2, 130, 65538, 131074, 262146, 524290 : getCardType = cT.Spell
             Case 4, 131076, 1048580 : getCardType = cT.Trap
             Case 65, 97 : getCardType = cT.Fusion
             Case 8193, 8225 : getCardType = cT.Synchro
             Case 8388609, 8388641 : getCardType = cT.Xyz
-            Case Else : MsgBox("Selection" & type)
+            Case Else
+                MsgBox("Selection" & type)
+                Select Case True
+                    Case (type And &H800000) <> 0 : getCardType = cT.Xyz
+                    Case (type And &H2000) <> 0 : getCardType = cT.Synchro
+                    Case (type And &H40) <> 0 : getCardType = cT.Fusion
+                    Case (type And 4) <> 0 : getCardType = cT.Trap
+                    Case (type And 2) <> 0 : getCardType = cT.Spell
+                    Case (type And 1) <> 0 : getCardType = cT.Monster
+                    Case Else : getCardType = -1
+                End Select
         End Select
     End Function
 

@@ -169,25 +169,33 @@ Public Class MainTests
 
     <Fact>
     Public Sub GetCardType_MapsEachKindAndAsksAboutAnUnknownType()
-        Assert.Equal({Main.cT.Monster, Main.cT.Spell, Main.cT.Trap, Main.cT.Fusion, Main.cT.Synchro, Main.cT.Xyz},
-                     {"26202165", "5318639", "41420027", "63519819", "44508094", "84013237"}.Select(Function(id) CType(form.getCardType(id), Main.cT)).ToArray())
-        Dim asked = False
-        Dim type = -1
-        Answering(Sub() type = form.getCardType("1"),
-            Sub(dialog)
-                asked = True
-                dialog.Close()
-            End Sub)
-        Assert.True(asked)
-        Assert.Equal(0, type)
+        Assert.Equal({Main.cT.Monster, Main.cT.Spell, Main.cT.Spell, Main.cT.Trap, Main.cT.Fusion, Main.cT.Synchro, Main.cT.Xyz},
+                     {"26202165", "5318639", "55761792", "41420027", "63519819", "44508094", "84013237"}.Select(Function(id) CType(form.getCardType(id), Main.cT)).ToArray())
+        ' An unmapped synchro tuner goes by its type bits; an id with no row is none of the kinds.
+        Dim asked = 0
+        Dim types As New List(Of Integer)
+        For Each id In {"50091196", "1"}
+            Answering(Sub() types.Add(form.getCardType(id)),
+                Sub(dialog)
+                    asked += 1
+                    dialog.Close()
+                End Sub)
+        Next
+        Assert.Equal(2, asked)
+        Assert.Equal({CInt(Main.cT.Synchro), -1}, types)
     End Sub
 
     <Fact>
-    Public Sub EmptyExtraAndSideDecks_AreListedWithNoCards()
+    Public Sub EmptyOrMissingExtraAndSideDecks_AreListedWithNoCards()
         File.WriteAllLines("main.ydk", {"#created by hand", "#main", "55144522", "#extra", "!side"})
-        Display("main.ydk")
-        Assert.Equal({"Main: (1 cards)", "Extra (0 cards)", "Side: (0 cards)"},
-                     {Control("lblMain").Text, Control("lblExtra").Text, Control("lblSide").Text})
-        Assert.Equal({"Main: (1 cards)", "      Pot of Greed", "Extra: (0 cards)", "Side: (0 cards)"}, Convert("flat", False))
+        File.WriteAllLines("bare.ydk", {"#created by hand", "#main", "55144522"})
+        For Each deck In {"main.ydk", "bare.ydk"}
+            Control("btnClear").PerformClick()
+            Display(deck)
+            Assert.Equal({"Main: (1 cards)", "Extra (0 cards)", "Side: (0 cards)"},
+                         {Control("lblMain").Text, Control("lblExtra").Text, Control("lblSide").Text})
+            Assert.Equal({"Main: (1 cards)", "      Pot of Greed", "Extra: (0 cards)", "Side: (0 cards)"}, Convert("flat", False))
+        Next
+        Assert.Contains("      Pot of Greed", Convert("grouped", True))
     End Sub
 End Class
