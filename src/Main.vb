@@ -118,9 +118,9 @@ Public Class Main
                         'sort into monster, spell, trap
                         While (group IsNot Nothing AndAlso group <> "#extra")
                             Select Case getCardType(group)
-                                Case cT.Monster : storeIntoArray(mm, group)
-                                Case cT.Spell : storeIntoArray(ms, group)
-                                Case cT.Trap : storeIntoArray(mt, group)
+                                Case CardType.Monster : storeIntoArray(mm, group)
+                                Case CardType.Spell : storeIntoArray(ms, group)
+                                Case CardType.Trap : storeIntoArray(mt, group)
                                 Case Else : MsgBox("Main")
                             End Select
                             group = inputFile.ReadLine
@@ -131,9 +131,9 @@ Public Class Main
                         'sort into fusion, syncro, XYZ
                         While (group IsNot Nothing AndAlso group <> "!side")
                             Select Case getCardType(group)
-                                Case cT.Fusion : storeIntoArray(em, group)
-                                Case cT.Synchro : storeIntoArray(es, group)
-                                Case cT.Xyz : storeIntoArray(ex, group)
+                                Case CardType.Fusion : storeIntoArray(em, group)
+                                Case CardType.Synchro : storeIntoArray(es, group)
+                                Case CardType.Xyz : storeIntoArray(ex, group)
                                 Case Else : MsgBox("Extra")
                             End Select
                             group = inputFile.ReadLine
@@ -144,12 +144,12 @@ Public Class Main
                         'sort into monster, spell, trap, Fusion, syncro, and XYZ
                         While (group <> "")
                             Select Case getCardType(group)
-                                Case cT.Monster : storeIntoArray(sm, group)
-                                Case cT.Spell : storeIntoArray(ss, group)
-                                Case cT.Trap : storeIntoArray(st, group)
-                                Case cT.Fusion : storeIntoArray(se, group)
-                                Case cT.Synchro : storeIntoArray(sx, group)
-                                Case cT.Xyz : storeIntoArray(sxx, group)
+                                Case CardType.Monster : storeIntoArray(sm, group)
+                                Case CardType.Spell : storeIntoArray(ss, group)
+                                Case CardType.Trap : storeIntoArray(st, group)
+                                Case CardType.Fusion : storeIntoArray(se, group)
+                                Case CardType.Synchro : storeIntoArray(sx, group)
+                                Case CardType.Xyz : storeIntoArray(sxx, group)
                                 Case Else : MsgBox("side")
                             End Select
                             group = inputFile.ReadLine
@@ -281,7 +281,7 @@ Public Class Main
     End Function
 
     'returns an int from type enumeration of cardtype given the card id
-    Public Enum cT
+    Public Enum CardType
         Monster
         Spell
         Trap
@@ -307,21 +307,21 @@ Public Class Main
         Select Case type
             ' These exact values are mapped. Any other value shows a message box, then goes by its
             ' kind bits; 0, when no row matched the id, is none of the kinds.
-            Case 17, 33, 129, 161, 545, 1057, 2081, 4113, 4129, 16401, 2097185, 4194337 : getCardType = cT.Monster
-            Case 2, 130, 65538, 131074, 262146, 524290 : getCardType = cT.Spell
-            Case 4, 131076, 1048580 : getCardType = cT.Trap
-            Case 65, 97 : getCardType = cT.Fusion
-            Case 8193, 8225 : getCardType = cT.Synchro
-            Case 8388609, 8388641 : getCardType = cT.Xyz
+            Case 17, 33, 129, 161, 545, 1057, 2081, 4113, 4129, 16401, 2097185, 4194337 : getCardType = CardType.Monster
+            Case 2, 130, 65538, 131074, 262146, 524290 : getCardType = CardType.Spell
+            Case 4, 131076, 1048580 : getCardType = CardType.Trap
+            Case 65, 97 : getCardType = CardType.Fusion
+            Case 8193, 8225 : getCardType = CardType.Synchro
+            Case 8388609, 8388641 : getCardType = CardType.Xyz
             Case Else
                 MsgBox("Selection" & type)
                 Select Case True
-                    Case (type And &H800000) <> 0 : getCardType = cT.Xyz
-                    Case (type And &H2000) <> 0 : getCardType = cT.Synchro
-                    Case (type And &H40) <> 0 : getCardType = cT.Fusion
-                    Case (type And 4) <> 0 : getCardType = cT.Trap
-                    Case (type And 2) <> 0 : getCardType = cT.Spell
-                    Case (type And 1) <> 0 : getCardType = cT.Monster
+                    Case (type And &H800000) <> 0 : getCardType = CardType.Xyz
+                    Case (type And &H2000) <> 0 : getCardType = CardType.Synchro
+                    Case (type And &H40) <> 0 : getCardType = CardType.Fusion
+                    Case (type And 4) <> 0 : getCardType = CardType.Trap
+                    Case (type And 2) <> 0 : getCardType = CardType.Spell
+                    Case (type And 1) <> 0 : getCardType = CardType.Monster
                     Case Else : getCardType = -1
                 End Select
         End Select

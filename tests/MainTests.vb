@@ -169,8 +169,8 @@ Public Class MainTests
 
     <Fact>
     Public Sub GetCardType_MapsEachKindAndAsksAboutAnUnknownType()
-        Assert.Equal({Main.cT.Monster, Main.cT.Spell, Main.cT.Spell, Main.cT.Trap, Main.cT.Fusion, Main.cT.Synchro, Main.cT.Xyz},
-                     {"26202165", "5318639", "55761792", "41420027", "63519819", "44508094", "84013237"}.Select(Function(id) CType(form.getCardType(id), Main.cT)).ToArray())
+        Assert.Equal({Main.CardType.Monster, Main.CardType.Spell, Main.CardType.Spell, Main.CardType.Trap, Main.CardType.Fusion, Main.CardType.Synchro, Main.CardType.Xyz},
+                     {"26202165", "5318639", "55761792", "41420027", "63519819", "44508094", "84013237"}.Select(Function(id) CType(form.getCardType(id), Main.CardType)).ToArray())
         ' An unmapped synchro tuner goes by its type bits; an id with no row is none of the kinds.
         Dim asked = 0
         Dim types As New List(Of Integer)
@@ -182,7 +182,7 @@ Public Class MainTests
                 End Sub)
         Next
         Assert.Equal(2, asked)
-        Assert.Equal({CInt(Main.cT.Synchro), -1}, types)
+        Assert.Equal({CInt(Main.CardType.Synchro), -1}, types)
     End Sub
 
     <Fact>
