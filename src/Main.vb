@@ -112,15 +112,15 @@ Public Class Main
                 Using outputFile As New StreamWriter(convPrefs.getOutputFileName & ".txt")
                     'group by type
                     If (convPrefs.getGroupByType) Then
-                        Dim mm(0), ms(0), mt(0), em(0), es(0), ex(0), sm(0), ss(0), st(0), se(0), sx(0), sxx(0) As String
+                        Dim mainMonsters(0), mainSpells(0), mainTraps(0), extraFusions(0), extraSynchros(0), extraXyz(0), sideMonsters(0), sideSpells(0), sideTraps(0), sideFusions(0), sideSynchros(0), sideXyz(0) As String
 
                         'main deck
                         'sort into monster, spell, trap
                         While (group IsNot Nothing AndAlso group <> "#extra")
                             Select Case getCardType(group)
-                                Case CardType.Monster : storeIntoArray(mm, group)
-                                Case CardType.Spell : storeIntoArray(ms, group)
-                                Case CardType.Trap : storeIntoArray(mt, group)
+                                Case CardType.Monster : storeIntoArray(mainMonsters, group)
+                                Case CardType.Spell : storeIntoArray(mainSpells, group)
+                                Case CardType.Trap : storeIntoArray(mainTraps, group)
                                 Case Else : MsgBox("Main")
                             End Select
                             group = inputFile.ReadLine
@@ -131,9 +131,9 @@ Public Class Main
                         'sort into fusion, syncro, XYZ
                         While (group IsNot Nothing AndAlso group <> "!side")
                             Select Case getCardType(group)
-                                Case CardType.Fusion : storeIntoArray(em, group)
-                                Case CardType.Synchro : storeIntoArray(es, group)
-                                Case CardType.Xyz : storeIntoArray(ex, group)
+                                Case CardType.Fusion : storeIntoArray(extraFusions, group)
+                                Case CardType.Synchro : storeIntoArray(extraSynchros, group)
+                                Case CardType.Xyz : storeIntoArray(extraXyz, group)
                                 Case Else : MsgBox("Extra")
                             End Select
                             group = inputFile.ReadLine
@@ -144,101 +144,101 @@ Public Class Main
                         'sort into monster, spell, trap, Fusion, syncro, and XYZ
                         While (group <> "")
                             Select Case getCardType(group)
-                                Case CardType.Monster : storeIntoArray(sm, group)
-                                Case CardType.Spell : storeIntoArray(ss, group)
-                                Case CardType.Trap : storeIntoArray(st, group)
-                                Case CardType.Fusion : storeIntoArray(se, group)
-                                Case CardType.Synchro : storeIntoArray(sx, group)
-                                Case CardType.Xyz : storeIntoArray(sxx, group)
+                                Case CardType.Monster : storeIntoArray(sideMonsters, group)
+                                Case CardType.Spell : storeIntoArray(sideSpells, group)
+                                Case CardType.Trap : storeIntoArray(sideTraps, group)
+                                Case CardType.Fusion : storeIntoArray(sideFusions, group)
+                                Case CardType.Synchro : storeIntoArray(sideSynchros, group)
+                                Case CardType.Xyz : storeIntoArray(sideXyz, group)
                                 Case Else : MsgBox("side")
                             End Select
                             group = inputFile.ReadLine
                         End While
 
-                        reDimAndSort(mm)
-                        reDimAndSort(ms)
-                        reDimAndSort(mt)
-                        reDimAndSort(em)
-                        reDimAndSort(es)
-                        reDimAndSort(ex)
-                        reDimAndSort(sm)
-                        reDimAndSort(ss)
-                        reDimAndSort(st)
-                        reDimAndSort(se)
-                        reDimAndSort(sx)
-                        reDimAndSort(sxx)
+                        reDimAndSort(mainMonsters)
+                        reDimAndSort(mainSpells)
+                        reDimAndSort(mainTraps)
+                        reDimAndSort(extraFusions)
+                        reDimAndSort(extraSynchros)
+                        reDimAndSort(extraXyz)
+                        reDimAndSort(sideMonsters)
+                        reDimAndSort(sideSpells)
+                        reDimAndSort(sideTraps)
+                        reDimAndSort(sideFusions)
+                        reDimAndSort(sideSynchros)
+                        reDimAndSort(sideXyz)
 
                         ' Lengths are read after reDimAndSort, so each count matches the names
                         ' printed and the section total is the sum of its per-type counts.
-                        outputFile.WriteLine("Main: (" & (mm.Length + ms.Length + mt.Length) & cards)
-                        outputFile.WriteLine("  Monsters: (" & mm.Length & cards)
-                        printNamesInTxt(outputFile, mm)
-                        outputFile.WriteLine("  Spells: (" & ms.Length & cards)
-                        printNamesInTxt(outputFile, ms)
-                        outputFile.WriteLine("  Traps: (" & mt.Length & cards)
-                        printNamesInTxt(outputFile, mt)
+                        outputFile.WriteLine("Main: (" & (mainMonsters.Length + mainSpells.Length + mainTraps.Length) & cards)
+                        outputFile.WriteLine("  Monsters: (" & mainMonsters.Length & cards)
+                        printNamesInTxt(outputFile, mainMonsters)
+                        outputFile.WriteLine("  Spells: (" & mainSpells.Length & cards)
+                        printNamesInTxt(outputFile, mainSpells)
+                        outputFile.WriteLine("  Traps: (" & mainTraps.Length & cards)
+                        printNamesInTxt(outputFile, mainTraps)
 
-                        outputFile.WriteLine("Extra: (" & (em.Length + es.Length + ex.Length) & cards)
-                        outputFile.WriteLine("  Fusion: (" & em.Length & cards)
-                        printNamesInTxt(outputFile, em)
-                        outputFile.WriteLine("  Syncro: (" & es.Length & cards)
-                        printNamesInTxt(outputFile, es)
-                        outputFile.WriteLine("  XYZ: (" & ex.Length & cards)
-                        printNamesInTxt(outputFile, ex)
+                        outputFile.WriteLine("Extra: (" & (extraFusions.Length + extraSynchros.Length + extraXyz.Length) & cards)
+                        outputFile.WriteLine("  Fusion: (" & extraFusions.Length & cards)
+                        printNamesInTxt(outputFile, extraFusions)
+                        outputFile.WriteLine("  Syncro: (" & extraSynchros.Length & cards)
+                        printNamesInTxt(outputFile, extraSynchros)
+                        outputFile.WriteLine("  XYZ: (" & extraXyz.Length & cards)
+                        printNamesInTxt(outputFile, extraXyz)
 
-                        outputFile.WriteLine("Side: (" & (sm.Length + ss.Length + st.Length + se.Length + sx.Length + sxx.Length) & cards)
-                        outputFile.WriteLine("  Monsters: (" & sm.Length & cards)
-                        printNamesInTxt(outputFile, sm)
-                        outputFile.WriteLine("  Spells: (" & ss.Length & cards)
-                        printNamesInTxt(outputFile, ss)
-                        outputFile.WriteLine("  Traps: (" & st.Length & cards)
-                        printNamesInTxt(outputFile, st)
-                        outputFile.WriteLine("  Fusion: (" & se.Length & cards)
-                        printNamesInTxt(outputFile, se)
-                        outputFile.WriteLine("  Syncro: (" & sx.Length & cards)
-                        printNamesInTxt(outputFile, sx)
-                        outputFile.WriteLine("  XYZ: (" & sxx.Length & cards)
-                        printNamesInTxt(outputFile, sxx)
+                        outputFile.WriteLine("Side: (" & (sideMonsters.Length + sideSpells.Length + sideTraps.Length + sideFusions.Length + sideSynchros.Length + sideXyz.Length) & cards)
+                        outputFile.WriteLine("  Monsters: (" & sideMonsters.Length & cards)
+                        printNamesInTxt(outputFile, sideMonsters)
+                        outputFile.WriteLine("  Spells: (" & sideSpells.Length & cards)
+                        printNamesInTxt(outputFile, sideSpells)
+                        outputFile.WriteLine("  Traps: (" & sideTraps.Length & cards)
+                        printNamesInTxt(outputFile, sideTraps)
+                        outputFile.WriteLine("  Fusion: (" & sideFusions.Length & cards)
+                        printNamesInTxt(outputFile, sideFusions)
+                        outputFile.WriteLine("  Syncro: (" & sideSynchros.Length & cards)
+                        printNamesInTxt(outputFile, sideSynchros)
+                        outputFile.WriteLine("  XYZ: (" & sideXyz.Length & cards)
+                        printNamesInTxt(outputFile, sideXyz)
                     Else 'not group by type
-                        Dim m(0), ext(0), s(0) As String
+                        Dim mainDeck(0), extraDeck(0), sideDeck(0) As String
 
                         'main deck
                         While (group IsNot Nothing AndAlso group <> "#extra")
                             ' Same one-spare-slot growth as storeIntoArray; reDimAndSort below
                             ' trims the spare slot.
-                            m(m.Length - 1) = getCardName(group)
-                            ReDim Preserve m(m.Length)
+                            mainDeck(mainDeck.Length - 1) = getCardName(group)
+                            ReDim Preserve mainDeck(mainDeck.Length)
                             group = inputFile.ReadLine
                         End While
 
                         group = inputFile.ReadLine
                         'extra deck
                         While (group IsNot Nothing AndAlso group <> "!side")
-                            ext(ext.Length - 1) = getCardName(group)
-                            ReDim Preserve ext(ext.Length)
+                            extraDeck(extraDeck.Length - 1) = getCardName(group)
+                            ReDim Preserve extraDeck(extraDeck.Length)
                             group = inputFile.ReadLine
                         End While
 
                         group = inputFile.ReadLine
                         'side deck
                         While (group <> "")
-                            s(s.Length - 1) = getCardName(group)
-                            ReDim Preserve s(s.Length)
+                            sideDeck(sideDeck.Length - 1) = getCardName(group)
+                            ReDim Preserve sideDeck(sideDeck.Length)
                             group = inputFile.ReadLine
                         End While
 
-                        reDimAndSort(m)
-                        reDimAndSort(ext)
-                        reDimAndSort(s)
+                        reDimAndSort(mainDeck)
+                        reDimAndSort(extraDeck)
+                        reDimAndSort(sideDeck)
 
-                        outputFile.WriteLine("Main: (" & m.Length & cards)
-                        printNamesInTxt(outputFile, m)
+                        outputFile.WriteLine("Main: (" & mainDeck.Length & cards)
+                        printNamesInTxt(outputFile, mainDeck)
 
-                        outputFile.WriteLine("Extra: (" & ext.Length & cards)
-                        printNamesInTxt(outputFile, ext)
+                        outputFile.WriteLine("Extra: (" & extraDeck.Length & cards)
+                        printNamesInTxt(outputFile, extraDeck)
 
-                        outputFile.WriteLine("Side: (" & s.Length & cards)
-                        printNamesInTxt(outputFile, s)
+                        outputFile.WriteLine("Side: (" & sideDeck.Length & cards)
+                        printNamesInTxt(outputFile, sideDeck)
                     End If
                 End Using
             End Using
