@@ -42,37 +42,37 @@ Public Class Main
             lstExtra.Items.Clear()
             lstSide.Items.Clear()
             Using sr As New StreamReader(txtFilename.Text)
-                Dim group As String = ""
+                Dim line As String = ""
                 'read in first 3 lines
                 Dim i As Integer = 0
-                ' Three reads happen here. The first two lines are skipped, and the third stays in
-                ' group as the first main-deck id, which the loop below handles.
+                ' Three reads happen here. The first two lines are skipped, and the third is left in
+                ' line as the first main-deck id, which the loop below handles.
                 Do
-                    group = sr.ReadLine
+                    line = sr.ReadLine
                     i = i + 1
                 Loop While (i <= 2)
 
                 ' Each section ends at its exact marker line, which is not added itself, or at the end
                 ' of the file. The following ReadLine moves past the marker.
-                While group IsNot Nothing AndAlso group <> "#extra"
+                While line IsNot Nothing AndAlso line <> "#extra"
                     ' The list boxes are Sorted, so names appear alphabetically whatever order the
                     ' file lists them in.
-                    lstMain.Items.Add(getCardName(group))
-                    group = sr.ReadLine
+                    lstMain.Items.Add(getCardName(line))
+                    line = sr.ReadLine
                 End While
 
-                group = sr.ReadLine
-                While group IsNot Nothing AndAlso group <> "!side"
-                    lstExtra.Items.Add(getCardName(group))  'add to listbox
-                    group = sr.ReadLine
+                line = sr.ReadLine
+                While line IsNot Nothing AndAlso line <> "!side"
+                    lstExtra.Items.Add(getCardName(line))  'add to listbox
+                    line = sr.ReadLine
                 End While
 
-                group = sr.ReadLine
+                line = sr.ReadLine
                 ' ReadLine returns Nothing at end of file, and VB compares Nothing as equal to an
                 ' empty string, so either a blank line or the end of the file ends the side deck.
-                While group <> ""
-                    lstSide.Items.Add(getCardName(group))   'add to listbox
-                    group = sr.ReadLine
+                While line <> ""
+                    lstSide.Items.Add(getCardName(line))   'add to listbox
+                    line = sr.ReadLine
                 End While
 
                 'update title with number of cards
@@ -100,10 +100,10 @@ Public Class Main
             If convPrefs.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return
 
             Using inputFile As New StreamReader(txtFilename.Text)
-                Dim group As String = ""
+                Dim line As String = ""
                 Dim i As Integer = 0
                 Do
-                    group = inputFile.ReadLine
+                    line = inputFile.ReadLine
                     i = i + 1
                 Loop While (i <= 2)
 
@@ -116,43 +116,43 @@ Public Class Main
 
                         'main deck
                         'sort into monster, spell, trap
-                        While (group IsNot Nothing AndAlso group <> "#extra")
-                            Select Case getCardType(group)
-                                Case CardType.Monster : storeIntoArray(mainMonsters, group)
-                                Case CardType.Spell : storeIntoArray(mainSpells, group)
-                                Case CardType.Trap : storeIntoArray(mainTraps, group)
+                        While (line IsNot Nothing AndAlso line <> "#extra")
+                            Select Case getCardType(line)
+                                Case CardType.Monster : storeIntoArray(mainMonsters, line)
+                                Case CardType.Spell : storeIntoArray(mainSpells, line)
+                                Case CardType.Trap : storeIntoArray(mainTraps, line)
                                 Case Else : MsgBox("Main")
                             End Select
-                            group = inputFile.ReadLine
+                            line = inputFile.ReadLine
                         End While
 
-                        group = inputFile.ReadLine
+                        line = inputFile.ReadLine
                         'extra deck
                         'sort into fusion, syncro, XYZ
-                        While (group IsNot Nothing AndAlso group <> "!side")
-                            Select Case getCardType(group)
-                                Case CardType.Fusion : storeIntoArray(extraFusions, group)
-                                Case CardType.Synchro : storeIntoArray(extraSynchros, group)
-                                Case CardType.Xyz : storeIntoArray(extraXyz, group)
+                        While (line IsNot Nothing AndAlso line <> "!side")
+                            Select Case getCardType(line)
+                                Case CardType.Fusion : storeIntoArray(extraFusions, line)
+                                Case CardType.Synchro : storeIntoArray(extraSynchros, line)
+                                Case CardType.Xyz : storeIntoArray(extraXyz, line)
                                 Case Else : MsgBox("Extra")
                             End Select
-                            group = inputFile.ReadLine
+                            line = inputFile.ReadLine
                         End While
 
-                        group = inputFile.ReadLine
+                        line = inputFile.ReadLine
                         'side deck
                         'sort into monster, spell, trap, Fusion, syncro, and XYZ
-                        While (group <> "")
-                            Select Case getCardType(group)
-                                Case CardType.Monster : storeIntoArray(sideMonsters, group)
-                                Case CardType.Spell : storeIntoArray(sideSpells, group)
-                                Case CardType.Trap : storeIntoArray(sideTraps, group)
-                                Case CardType.Fusion : storeIntoArray(sideFusions, group)
-                                Case CardType.Synchro : storeIntoArray(sideSynchros, group)
-                                Case CardType.Xyz : storeIntoArray(sideXyz, group)
+                        While (line <> "")
+                            Select Case getCardType(line)
+                                Case CardType.Monster : storeIntoArray(sideMonsters, line)
+                                Case CardType.Spell : storeIntoArray(sideSpells, line)
+                                Case CardType.Trap : storeIntoArray(sideTraps, line)
+                                Case CardType.Fusion : storeIntoArray(sideFusions, line)
+                                Case CardType.Synchro : storeIntoArray(sideSynchros, line)
+                                Case CardType.Xyz : storeIntoArray(sideXyz, line)
                                 Case Else : MsgBox("side")
                             End Select
-                            group = inputFile.ReadLine
+                            line = inputFile.ReadLine
                         End While
 
                         reDimAndSort(mainMonsters)
@@ -203,28 +203,28 @@ Public Class Main
                         Dim mainDeck(0), extraDeck(0), sideDeck(0) As String
 
                         'main deck
-                        While (group IsNot Nothing AndAlso group <> "#extra")
+                        While (line IsNot Nothing AndAlso line <> "#extra")
                             ' Same one-spare-slot growth as storeIntoArray; reDimAndSort below
                             ' trims the spare slot.
-                            mainDeck(mainDeck.Length - 1) = getCardName(group)
+                            mainDeck(mainDeck.Length - 1) = getCardName(line)
                             ReDim Preserve mainDeck(mainDeck.Length)
-                            group = inputFile.ReadLine
+                            line = inputFile.ReadLine
                         End While
 
-                        group = inputFile.ReadLine
+                        line = inputFile.ReadLine
                         'extra deck
-                        While (group IsNot Nothing AndAlso group <> "!side")
-                            extraDeck(extraDeck.Length - 1) = getCardName(group)
+                        While (line IsNot Nothing AndAlso line <> "!side")
+                            extraDeck(extraDeck.Length - 1) = getCardName(line)
                             ReDim Preserve extraDeck(extraDeck.Length)
-                            group = inputFile.ReadLine
+                            line = inputFile.ReadLine
                         End While
 
-                        group = inputFile.ReadLine
+                        line = inputFile.ReadLine
                         'side deck
-                        While (group <> "")
-                            sideDeck(sideDeck.Length - 1) = getCardName(group)
+                        While (line <> "")
+                            sideDeck(sideDeck.Length - 1) = getCardName(line)
                             ReDim Preserve sideDeck(sideDeck.Length)
-                            group = inputFile.ReadLine
+                            line = inputFile.ReadLine
                         End While
 
                         reDimAndSort(mainDeck)
