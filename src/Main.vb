@@ -20,18 +20,18 @@ Public Class Main
 
     Private Sub btnBrowse_Click(sender As Object, e As EventArgs) Handles btnBrowse.Click
         'dialog box that shows local directory and looking for ydk files
-        Dim files As New OpenFileDialog()
-        files.Title = "Open .ydk file"
+        Dim fileDialog As New OpenFileDialog()
+        fileDialog.Title = "Open .ydk file"
         ' Resolves cards.cdb against the current directory, the same place the connection string
         ' looks, so the dialog opens beside the database.
-        files.InitialDirectory = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath("cards.cdb"))
-        files.Filter = "YGOPRO Deck File (*.ydk)|*.ydk*"
-        files.FilterIndex = 2
-        files.RestoreDirectory = True
+        fileDialog.InitialDirectory = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath("cards.cdb"))
+        fileDialog.Filter = "YGOPRO Deck File (*.ydk)|*.ydk*"
+        fileDialog.FilterIndex = 2
+        fileDialog.RestoreDirectory = True
 
-        If files.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        If fileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
             'sets filename textbox to file directory
-            txtFilename.Text = files.FileName
+            txtFilename.Text = fileDialog.FileName
         End If
     End Sub
 
