@@ -270,8 +270,7 @@ Public Class Main
         Using command As New SQLiteCommand(con)
             command.CommandText = "SELECT * FROM texts WHERE id = @id"
             command.Parameters.AddWithValue("@id", cardNo)
-            Dim reader As SQLiteDataReader = command.ExecuteReader
-            Using (reader)
+            Using reader As SQLiteDataReader = command.ExecuteReader
                 While reader.Read
                     'sets cardname to the 2nd column of the resulting row (name of card)
                     getCardName = reader.GetString(1)
@@ -294,8 +293,7 @@ Public Class Main
         Using command As New SQLiteCommand(con)
             command.CommandText = "SELECT * FROM datas WHERE id = @id"
             command.Parameters.AddWithValue("@id", cardNo)
-            Dim reader As SQLiteDataReader = command.ExecuteReader
-            Using (reader)
+            Using reader As SQLiteDataReader = command.ExecuteReader
                 While reader.Read
                     'sets type to the 5th column as a Long of the resulting row (type integer)
                     type = reader.GetInt64(4)
